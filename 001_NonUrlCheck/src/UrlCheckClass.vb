@@ -145,6 +145,12 @@ Public Class UrlCheckClass
 
         NowDtt = dtt
 
+        WebMulti = New clsWebMultiThread
+        WebMulti.Init()
+        Dim thr As New System.Threading.Thread(AddressOf WebMulti.Start)
+        thr.IsBackground = True
+        thr.Start()
+
         Return dtt
     End Function
 

@@ -1,0 +1,19 @@
+#!/usr/bin/env bash
+# Installs what is missing (Mono, Xvfb), builds both parts and runs all tests under Mono.
+set -euo pipefail
+cd "$(dirname "$0")"
+if ! command -v mono >/dev/null || ! command -v xvfb-run >/dev/null || [ ! -f /usr/lib/mono/4.5/Mono.Data.Sqlite.dll ]; then
+  apt-get update && DEBIAN_FRONTEND=noninteractive apt-get install -y mono-complete xvfb xauth
+fi
+status=0; passed=0; failed=0
+for t in 001_NonUrlCheck/tests/NonUrlCheck.Tests.vbproj; do
+  dotnet build "$t" -nologo -v q
+  runner=$(find "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net472" -name xunit.console.exe | head -n 1)
+  dll="$(dirname "$t")/bin/Debug/net48/$(basename "$t" .vbproj).dll"
+  MONO_IOMAP=all xvfb-run -a mono "$runner" "$dll" | tee /tmp/xunit.out || status=1
+  read -r total fails < <(sed -n 's/.*Total: \([0-9]*\), Errors: \([0-9]*\), Failed: \([0-9]*\).*/\1 \3/p' /tmp/xunit.out | tail -n 1) || true
+  passed=$((passed + ${total:-0} - ${fails:-0})); failed=$((failed + ${fails:-0}))
+done
+dotnet build 001_NonUrlCheck/example/NonUrlCheckExample.vbproj -nologo -v q
+echo "tests: $passed passed, $failed failed"
+exit $status
