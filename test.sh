@@ -15,5 +15,6 @@ for t in 001_NonUrlCheck/tests/NonUrlCheck.Tests.vbproj; do
   passed=$((passed + ${total:-0} - ${fails:-0})); failed=$((failed + ${fails:-0}))
 done
 dotnet build 001_NonUrlCheck/example/NonUrlCheckExample.vbproj -nologo -v q
+dotnet build 002_passwordmemo/src/passwordmemo.vbproj -nologo -v q
 echo "tests: $passed passed, $failed failed"
 exit $status

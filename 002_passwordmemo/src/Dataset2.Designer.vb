@@ -541,7 +541,7 @@ Public Class Dataset2
         End Sub
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-        Public Property a() As String
+        Public Property NO() As String
             Get
                 Try 
                     Return CType(Me(Me.tableelement1.aColumn),String)
@@ -555,7 +555,7 @@ Public Class Dataset2
         End Property
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-        Public Property b() As String
+        Public Property KEY1() As String
             Get
                 Try 
                     Return CType(Me(Me.tableelement1.bColumn),String)
@@ -569,7 +569,7 @@ Public Class Dataset2
         End Property
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-        Public Property c() As String
+        Public Property KEY2() As String
             Get
                 Try 
                     Return CType(Me(Me.tableelement1.cColumn),String)
@@ -583,7 +583,7 @@ Public Class Dataset2
         End Property
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-        Public Property d() As String
+        Public Property URL() As String
             Get
                 Try 
                     Return CType(Me(Me.tableelement1.dColumn),String)
@@ -597,7 +597,7 @@ Public Class Dataset2
         End Property
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-        Public Property f() As String
+        Public Property KIJI() As String
             Get
                 Try 
                     Return CType(Me(Me.tableelement1.fColumn),String)

@@ -23,11 +23,11 @@ Partial Public Class Form1
     Friend WithEvents RichTextBox3 As System.Windows.Forms.RichTextBox
     Friend WithEvents ListView3 As System.Windows.Forms.ListView
     Friend WithEvents Label9 As System.Windows.Forms.Label
-	Private Sub Form1_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs)
+	Private Sub Form1_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' Closing the form empties the system clipboard, whichever program put the content there.
         Clipboard.Clear()
     End Sub
-    Private Sub Form1_Load(sender As Object, e As EventArgs)
+    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Cursor.Current = Cursors.WaitCursor
         Try
             ' The field keeps only the last listener created, the one for ListView3.

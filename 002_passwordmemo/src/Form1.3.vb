@@ -301,7 +301,7 @@ j1:     Dim openform As New Form5
     End Sub
 
 
-    Private Sub Form1_Resize(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Form1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         Dim intA As Integer
         If Me.WindowState = FormWindowState.Minimized Then
             Dim intHowMess As String
@@ -333,7 +333,7 @@ j1:     Dim openform As New Form5
         End If
     End Sub
 
-    Private Sub Form1_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Form1_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
         If Me.WindowState = FormWindowState.Maximized Then
             ' With a maximised form of 1296x1000, for example, the tab control is 1283x915 and the
             ' lists are 1268x545. The text boxes start at y=554 and the buttons at y=859.
@@ -396,7 +396,7 @@ j1:     Dim openform As New Form5
     End Sub
 
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         If strOpenPassIn9Visible = vbNullString Or strOpenPassIn9Visible = "非表示" Then
             GoTo j1
         End If
@@ -414,7 +414,7 @@ j1:     Form = Me
         Call Class1.MainAutoLogin()
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         ' Unlike Button1, no second-password check comes before opening the web page.
         Form = Me
         intListViewCount = ListView2.SelectedItems.Count
@@ -430,7 +430,7 @@ j1:     Form = Me
         'Call the sort method to manually sort.
         Me.ListView1.Sort()
     End Sub
-    Private Sub ListView2_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs)
+    Private Sub ListView2_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles ListView2.ColumnClick
         'Create a new instance of the ListViewItemComparer class
         'and pass in the column that was clicked on and the
         'SortOrder to the constructor.
@@ -439,7 +439,7 @@ j1:     Form = Me
         'Call the sort method to manually sort.
         Me.ListView2.Sort()
     End Sub
-    Private Sub ListView3_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs)
+    Private Sub ListView3_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles ListView3.ColumnClick
         'Create a new instance of the ListViewItemComparer class
         'and pass in the column that was clicked on and the
         'SortOrder to the constructor.

@@ -102,7 +102,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' Restores fixed column widths after a user drag on ListView2.
     ''' </summary>
-    Private Sub ListView2_ColumnWidthChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnWidthChangedEventArgs)
+    Private Sub ListView2_ColumnWidthChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnWidthChangedEventArgs) Handles ListView2.ColumnWidthChanged
         ' ColumnWidthChanging sets intCheck4 to 1 before this runs, so widths are snapped back
         ' only after a width change that went through ColumnWidthChanging. The flag is cleared at
         ' the end. intCheck4 is shared with ListView3, so a change started in one list is handled
@@ -127,7 +127,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub ListView2_ColumnWidthChanging(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnWidthChangingEventArgs)
+    Private Sub ListView2_ColumnWidthChanging(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnWidthChangingEventArgs) Handles ListView2.ColumnWidthChanging
         intCheck4 = 1
     End Sub
 
@@ -135,7 +135,7 @@ Partial Public Class Form1
     ''' Sets the commands to match ListView2's selection. In this tab, ID and password copy are off
     ''' for every selection.
     ''' </summary>
-    Private Sub ListView2_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ListView2_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView2.SelectedIndexChanged
         If ListView2.SelectedItems.Count = 0 Then
             RichTextBox2.Text = vbNullString
             Button2.Enabled = False
@@ -193,7 +193,7 @@ Partial Public Class Form1
     ''' Restores fixed column widths after a user drag on ListView3, with columns 3 and 4 following
     ''' the visibility settings.
     ''' </summary>
-    Private Sub ListView3_ColumnWidthChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnWidthChangedEventArgs)
+    Private Sub ListView3_ColumnWidthChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnWidthChangedEventArgs) Handles ListView3.ColumnWidthChanged
         If intCheck4 = 1 Then
             If ListView3.Columns(0).Width <> 30 Then ListView3.Columns(0).Width = 30
             If ListView3.Columns(1).Width <> 110 Then ListView3.Columns(1).Width = 110
@@ -228,7 +228,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub ListView3_ColumnWidthChanging(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnWidthChangingEventArgs)
+    Private Sub ListView3_ColumnWidthChanging(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnWidthChangingEventArgs) Handles ListView3.ColumnWidthChanging
         intCheck4 = 1
     End Sub
 
@@ -236,7 +236,7 @@ Partial Public Class Form1
     ''' Sets the commands to match ListView3's selection. URL copy is off for every selection in
     ''' this tab.
     ''' </summary>
-    Private Sub ListView3_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ListView3_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView3.SelectedIndexChanged
         If ListView3.SelectedItems.Count = 0 Then
             RichTextBox3.Text = vbNullString
             MenuItem13.Enabled = False
@@ -309,7 +309,7 @@ Partial Public Class Form1
     ''' Rebuilds the command states from the item count and selection of the tab just shown. Copy
     ''' and Select All are turned off for every tab at the end.
     ''' </summary>
-    Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
         If TabControl1.SelectedIndex = 0 Then
             ' Val reads the leading number of the label text, so "12件" gives 12, and empty or
             ' non-numeric text gives 0. A 0 disables MenuItem8, MenuItem9, ToolStripButton1,

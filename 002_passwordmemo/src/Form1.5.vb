@@ -611,7 +611,7 @@ Partial Public Class Form1
     ''' A click turns Copy off, and the MouseMove handler turns it back on once text is selected.
     ''' Select All is enabled only when the current tab's box has text.
     ''' </summary>
-    Private Sub RichTextBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RichTextBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RichTextBox1.Click, RichTextBox2.Click, RichTextBox3.Click
 
 
         コピーToolStripMenuItem.Enabled = False
@@ -640,7 +640,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub RichTextBox1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub RichTextBox1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles RichTextBox1.MouseMove, RichTextBox2.MouseMove, RichTextBox3.MouseMove
 
         If TabControl1.SelectedIndex = 0 Then
             ' Nothing equals "" here, so Copy is enabled only for a non-empty selection.

@@ -565,7 +565,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub ToolStripComboBox4_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripComboBox4_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripComboBox4.SelectedIndexChanged
         ' The combo's selected index is used directly as a ListView2 row index, so the combo
         ' entries must match ListView2's rows in count and order. A -1 index or a shorter list
         ' throws. strUrlT must be set before MainWebOpenT is called.
@@ -573,7 +573,7 @@ Partial Public Class Form1
         Call Class1.MainWebOpenT()
     End Sub
 
-    Private Sub ToolStripMenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem3.Click
         ' Checked is flipped by this code itself, so turning on CheckOnClick for this item would
         ' flip it twice and cancel the change. The three boxes always share one wrap setting.
         If ToolStripMenuItem3.Checked = False Then

@@ -125,7 +125,7 @@ Partial Public Class Form1
         oleCn.Close()
     End Sub
 
-    Private Sub ToolStripButton12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton12.Click
         If TabControl1.SelectedIndex = 0 Then
             ' The label count sets the loop length, so it must equal the number of items in the
             ' list, or Items(i) fails.
@@ -141,13 +141,13 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub BackgroundWorker1_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub BackgroundWorker1_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
         ' DoWork only raises ProgressChanged. The checks run in that handler on the UI thread,
         ' which is why it can touch the lists and labels directly.
         BackgroundWorker1.ReportProgress(1)
     End Sub
 
-    Private Sub BackgroundWorker1_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs)
+    Private Sub BackgroundWorker1_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles BackgroundWorker1.ProgressChanged
         Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
         Try
