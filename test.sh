@@ -6,7 +6,7 @@ if ! command -v mono >/dev/null || ! command -v xvfb-run >/dev/null || [ ! -f /u
   apt-get update && DEBIAN_FRONTEND=noninteractive apt-get install -y mono-complete xvfb xauth
 fi
 status=0; passed=0; failed=0
-for t in 001_NonUrlCheck/tests/NonUrlCheck.Tests.vbproj; do
+for t in 001_NonUrlCheck/tests/NonUrlCheck.Tests.vbproj 002_passwordmemo/tests/passwordmemo.Tests.vbproj; do
   dotnet build "$t" -nologo -v q
   runner=$(find "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net472" -name xunit.console.exe | head -n 1)
   dll="$(dirname "$t")/bin/Debug/net48/$(basename "$t" .vbproj).dll"

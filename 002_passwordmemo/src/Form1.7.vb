@@ -198,10 +198,11 @@ Partial Public Class Form1
                     ElseIf TabControl1.SelectedIndex = 2 Then
                     End If
                 Catch ex As System.Net.WebException
-                    ' Matching is on message text, which depends on the system's display language.
-                    ' Only these three failures mark the row red; any other WebException removes
-                    ' it like a working link.
-                    If ex.Message = "リモート サーバーがエラーを返しました: (404) 見つかりません" Or ex.Message.Contains("リモート名を解決できませんでした") Or ex.Message.Contains("リモート サーバーに接続できません。") Then
+                    ' Only these three failures mark the row red, known by the Japanese message texts
+                    ' or by the status; any other WebException removes it like a working link.
+                    If ex.Message = "リモート サーバーがエラーを返しました: (404) 見つかりません" Or ex.Message.Contains("リモート名を解決できませんでした") Or ex.Message.Contains("リモート サーバーに接続できません。") _
+                            Or ex.Status = System.Net.WebExceptionStatus.NameResolutionFailure Or ex.Status = System.Net.WebExceptionStatus.ConnectFailure _
+                            Or (TypeOf ex.Response Is System.Net.HttpWebResponse AndAlso CType(ex.Response, System.Net.HttpWebResponse).StatusCode = System.Net.HttpStatusCode.NotFound) Then
                         If TabControl1.SelectedIndex = 0 Then
                             ListView1.Items(i).BackColor = Color.Red
                         ElseIf TabControl1.SelectedIndex = 1 Then
