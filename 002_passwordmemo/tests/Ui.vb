@@ -3,7 +3,7 @@ Imports Mono.Data.Sqlite
 
 ''' <summary>
 ''' Runs the program's forms on one message-loop thread, answers the dialogs they open (in the
-''' order the test expects them; any other message box is closed and recorded), and gives each
+''' order the test expects each type; any other message box is closed and recorded), and gives each
 ''' test a fresh copy of the shipped database in its own working folder.
 ''' </summary>
 Public Module Ui
@@ -76,15 +76,20 @@ Public Module Ui
             If Not isMessage AndAlso Not f.Modal Then Continue For
             Dim answer As Action(Of Form) = Nothing
             SyncLock Pending
-                If Pending.Count > 0 AndAlso (Pending(0).Key.IsInstanceOfType(f) Or (isMessage And Pending(0).Key Is GetType(MessageBox))) Then
-                    answer = Pending(0).Value
-                    Pending.RemoveAt(0)
-                End If
+                For i As Integer = 0 To Pending.Count - 1
+                    If Pending(i).Key.IsInstanceOfType(f) Or (isMessage And Pending(i).Key Is GetType(MessageBox)) Then
+                        answer = Pending(i).Value
+                        Pending.RemoveAt(i)
+                        Exit For
+                    End If
+                Next
             End SyncLock
             f.Tag = "answered"
             If isMessage Then Messages.Add(MessageText(f))
             If answer IsNot Nothing Then
-                answer(f)
+                ' Answered after this tick returns, so the timer goes on ticking in the dialogs the
+                ' answer opens.
+                Host.BeginInvoke(answer, f)
             ElseIf isMessage Then
                 f.Close()
             Else
@@ -142,6 +147,13 @@ Public Module Ui
             End Sub)
         Return main
     End Function
+
+    ' A fresh database that one start has brought to the program's schema.
+    Public Sub StartedDatabase()
+        FreshDatabase()
+        Dim main As Form1 = StartMain()
+        Run(Sub() main.Close())
+    End Sub
 
     ' Waits (pumping the message loop thread) until the pending answers are used.
     Public Sub Settle()
