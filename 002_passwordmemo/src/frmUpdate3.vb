@@ -29,7 +29,7 @@ Public Class frmUpdate3
     End Sub
 
     ' Fills the fields from the selected item whose ID was chosen, and remembers its position.
-    Private Sub ComboBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox1.TextChanged
+    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
         For i As Integer = 1 To Form.ListView3.SelectedItems.Count
             Dim item As ListViewItem = Form.ListView3.SelectedItems(i - 1)
             If ComboBox1.Text = item.Text Then

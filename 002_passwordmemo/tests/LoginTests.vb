@@ -12,6 +12,7 @@ Public Class LoginTests
                                    f.TextBox2.Text = password
                                    f.Button1.PerformClick()
                                End Sub)
+        intCount = 0 : intCount2 = 0 : intCount3 = 0
         Run(Sub()
                 main = New Form1()
                 Try

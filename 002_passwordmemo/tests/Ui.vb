@@ -11,6 +11,7 @@ Public Module Ui
     Private Host As Control
     Private ReadOnly Pending As New List(Of KeyValuePair(Of Type, Action(Of Form)))
     Public ReadOnly Messages As New List(Of String)
+    Private ReadOnly Failures As New List(Of Exception)
 
     Private Sub Start()
         If Host IsNot Nothing Then Exit Sub
@@ -40,6 +41,8 @@ Public Module Ui
                                               err = ex
                                           End Try
                                       End Sub))
+        If err Is Nothing AndAlso Failures.Count > 0 Then err = Failures(0)
+        Failures.Clear()
         If err IsNot Nothing Then Throw New Exception(err.ToString, err)
     End Sub
 
@@ -89,7 +92,14 @@ Public Module Ui
             If answer IsNot Nothing Then
                 ' Answered after this tick returns, so the timer goes on ticking in the dialogs the
                 ' answer opens.
-                Host.BeginInvoke(answer, f)
+                Host.BeginInvoke(New MethodInvoker(Sub()
+                                                       Try
+                                                           answer(f)
+                                                       Catch ex As Exception
+                                                           Failures.Add(ex)
+                                                           f.Close()
+                                                       End Try
+                                                   End Sub))
             ElseIf isMessage Then
                 f.Close()
             Else
@@ -141,6 +151,8 @@ Public Module Ui
     Public Function StartMain() As Form1
         Dim main As Form1 = Nothing
         Expect(Of frmRecordAbout)(Sub(f) f.Close())
+        ' Each start of the program is a new process, with its counters at zero.
+        intCount = 0 : intCount2 = 0 : intCount3 = 0
         Run(Sub()
                 main = New Form1()
                 main.Show()
