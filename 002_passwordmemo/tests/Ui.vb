@@ -119,8 +119,11 @@ Public Module Ui
             File.Copy(page, Path.Combine(dir, "HTML", Path.GetFileName(page)))
         Next
         Directory.SetCurrentDirectory(dir)
-        AccessPath = Path.Combine(dir, "access.mdb")
-        AccessPath2 = Path.Combine(dir, "autologin.mdb")
+        ' Module1 (and the forms it makes) first starts on the forms' thread, as in the program.
+        Run(Sub()
+                AccessPath = Path.Combine(dir, "access.mdb")
+                AccessPath2 = Path.Combine(dir, "autologin.mdb")
+            End Sub)
         SyncLock Pending
             Pending.Clear()
         End SyncLock
