@@ -10,8 +10,12 @@ for t in 001_NonUrlCheck/tests/NonUrlCheck.Tests.vbproj 002_passwordmemo/tests/p
   dotnet build "$t" -nologo -v q
   runner=$(find "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net472" -name xunit.console.exe | head -n 1)
   dll="$(dirname "$t")/bin/Debug/net48/$(basename "$t" .vbproj).dll"
-  MONO_IOMAP=all timeout 1200 xvfb-run -a mono "$runner" "$dll" | tee /tmp/xunit.out || status=1
+  # passwordmemo's forms are left to the process's end, not to an app domain's unloading.
+  flags=""; [[ $t == 002_* ]] && flags="-noappdomain"
+  total=""
+  MONO_IOMAP=all timeout 1200 xvfb-run -a mono "$runner" "$dll" $flags | tee /tmp/xunit.out || status=1
   read -r total fails < <(sed -n 's/.*Total: \([0-9]*\), Errors: \([0-9]*\), Failed: \([0-9]*\).*/\1 \3/p' /tmp/xunit.out | tail -n 1) || true
+  [ -n "${total:-}" ] || status=1
   passed=$((passed + ${total:-0} - ${fails:-0})); failed=$((failed + ${fails:-0}))
 done
 dotnet build 001_NonUrlCheck/example/NonUrlCheckExample.vbproj -nologo -v q

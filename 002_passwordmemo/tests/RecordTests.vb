@@ -144,4 +144,35 @@ Public Class RecordTests
             End Sub)
         Assert.Equal(generated, updated)
     End Sub
+
+    ' 参照 lists the inputs of the record's login page; the chosen ones become its auto-login names.
+    <Fact>
+    Public Sub TheLoginPageInputsFillTheAutoLoginNames()
+        Dim site As New Site()
+        site.Pages("/login") = "<form action=""/s""><input type=""text"" name=""user""><input type=""password"" name=""pw""><input type=""image"" name=""go""></form>"
+        StartedDatabase()
+        Sql("INSERT INTO PPP(HOSUTO,HOSUTO2,HOSUTO3,HOSUTO5,HOSUTO6,HOSUTO12) VALUES('Shop','me','pw','2026/01/01',?,'9999')", site.Url & "/login")
+        Dim main As Form1 = StartMain()
+        Dim names As String = Nothing
+        Expect(Of frmAutoLogin)(Sub(f)
+                                    For Each i As Integer In New Integer() {0, 1, 2}
+                                        f.ListView1.Items(i).Selected = True
+                                        Dim b As Button = New Button() {f.Button1, f.Button2, f.Button3}(i)
+                                        b.PerformClick()
+                                        f.ListView1.Items(i).Selected = False
+                                    Next
+                                    f.Close()
+                                End Sub)
+        Expect(Of Form4)(Sub(f)
+                             f.Button4.PerformClick()
+                             names = f.TextBox6.Text & " " & f.TextBox7.Text & " " & f.TextBox8.Text
+                             f.Close()
+                         End Sub)
+        Run(Sub()
+                main.ListView1.Items(0).Selected = True
+                main.ToolStripButton4.PerformClick()
+                main.Close()
+            End Sub)
+        Assert.Equal("user pw image", names)
+    End Sub
 End Class

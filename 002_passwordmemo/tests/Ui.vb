@@ -88,6 +88,9 @@ Public Module Ui
                 Next
             End SyncLock
             f.Tag = "answered"
+            ' A dialog is not disposed after ShowDialog; Mono's finalizer of a form fails once the
+            ' test process is shutting down.
+            GC.SuppressFinalize(f)
             If isMessage Then Messages.Add(MessageText(f))
             If answer IsNot Nothing Then
                 ' Answered after this tick returns, so the timer goes on ticking in the dialogs the
@@ -112,7 +115,7 @@ Public Module Ui
     Public Sub FreshDatabase()
         Dim dir As String = Path.Combine(Path.GetTempPath(), "pm" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(Path.Combine(dir, "HTML"))
-        Dim bin As String = AppDomain.CurrentDomain.BaseDirectory
+        Dim bin As String = Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().Location)
         File.Copy(Path.Combine(bin, "access.mdb"), Path.Combine(dir, "access.mdb"))
         File.Copy(Path.Combine(bin, "autologin.mdb"), Path.Combine(dir, "autologin.mdb"))
         For Each page As String In Directory.GetFiles(Path.Combine(bin, "HTML"))
