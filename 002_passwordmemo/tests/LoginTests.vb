@@ -34,13 +34,13 @@ Public Class LoginTests
 
         Dim red As Boolean = False
         Expect(Of frmRecordAbout)(Sub(f)
-                                      red = f.ListView1.Items(0).ForeColor = Drawing.Color.Red
+                                      red = f.ListView1.Items(1).ForeColor = Drawing.Color.Red And f.ListView1.Items(0).ForeColor <> Drawing.Color.Red
                                       Assert.Equal(3, f.ListView1.Items.Count)
                                       f.Close()
                                   End Sub)
         Dim opened As Form1 = StartWithLogin("admin", "secret")
         Assert.False(opened.IsDisposed)
-        Assert.False(red)
+        Assert.True(red)
         Assert.Equal(New String() {"1", "0"}, Sql("SELECT HOSUTO6 FROM RECORD WHERE HOSUTO3='admin' ORDER BY ID"))
         Run(Sub() opened.Close())
     End Sub
