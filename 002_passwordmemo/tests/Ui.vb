@@ -172,15 +172,4 @@ Public Module Ui
         Dim main As Form1 = StartMain()
         Run(Sub() main.Close())
     End Sub
-
-    ' Waits (pumping the message loop thread) until the pending answers are used.
-    Public Sub Settle()
-        For i As Integer = 1 To 100
-            SyncLock Pending
-                If Pending.Count = 0 Then Exit For
-            End SyncLock
-            Thread.Sleep(50)
-        Next
-        Run(Sub() Application.DoEvents())
-    End Sub
 End Module
