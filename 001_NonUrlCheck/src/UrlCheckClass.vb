@@ -165,8 +165,8 @@ Public Class UrlCheckClass
             Dim udir_fil As String = GetDirUrl(url_fil)
             Dim udir_fil_s As String = ""
             If uri_fil.Host <> "" Then
-                itg3 = udir_fil.IndexOf(uri_fil.Host)
-                If itg3 >= 0 Then udir_fil_s = url_fil.Substring(0, itg3 + uri_fil.Host.Length + 1)
+                itg3 = udir_fil.IndexOf(uri_fil.Authority)
+                If itg3 >= 0 Then udir_fil_s = url_fil.Substring(0, itg3 + uri_fil.Authority.Length + 1)
             End If
 
             Dim bol5 As Boolean
@@ -438,7 +438,7 @@ Public Class UrlCheckClass
                     If itg0 = 0 Then u_t_c(0) = url_fil & u_t_c(0)
                     itg0 = u_t_c(0).IndexOf("/")
                     ' A root-relative "/x" resolves against UrlTopDir for file addresses, and
-                    ' against scheme and host otherwise.
+                    ' against scheme, host and port otherwise.
                     If itg0 = 0 Then
                         If uri_fil.Scheme = "file" Then
                             u_t_c(0) = UrlTopDir & u_t_c(0).Substring(1)

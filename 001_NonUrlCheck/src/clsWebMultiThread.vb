@@ -341,6 +341,11 @@ Class clsWebMultiThread
 							End If
 						Next
 
+						'同時接続数に達している場合は、次の待機まで開始しない
+						If nowIdx >= UrlCheckClass.WebThreadNum Or chkIdx >= UrlCheckClass.WebThreadNum Then
+							Exit While
+						End If
+
 						' Each element gets its own instance holding its index. The thread
 						' reference and stm are stored under the lock so that Abort and the
 						' timeout check can find the running thread.

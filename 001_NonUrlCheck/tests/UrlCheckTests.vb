@@ -2,6 +2,8 @@
 ' NonUrlCheck.dll does, then checks the rules the jobs rest on.
 Public Class UrlCheckTests
     Private Shared ReadOnly Pages As New Dictionary(Of String, Byte())
+    ' Requests open at the server now, and the most seen at once; pages named slow* take 0.5 s.
+    Private Shared OpenNow, MaxOpen As Integer
 
     Private Shared Function StartSite() As String
         Dim probe As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
@@ -23,15 +25,24 @@ Public Class UrlCheckTests
             Sub()
                 Do While listener.IsListening
                     Dim ctx As Net.HttpListenerContext = listener.GetContext()
-                    Dim path As String = ctx.Request.Url.AbsolutePath
-                    If Pages.ContainsKey(path) Then
-                        Dim ext As String = IO.Path.GetExtension(path)
-                        ctx.Response.ContentType = If(ext = ".html", "text/html", If(ext = ".css", "text/css", "image/png"))
-                        ctx.Response.OutputStream.Write(Pages(path), 0, Pages(path).Length)
-                    Else
-                        ctx.Response.StatusCode = 404
-                    End If
-                    ctx.Response.Close()
+                    Threading.ThreadPool.QueueUserWorkItem(
+                        Sub()
+                            Dim open As Integer = Threading.Interlocked.Increment(OpenNow)
+                            SyncLock Pages
+                                MaxOpen = Math.Max(MaxOpen, open)
+                            End SyncLock
+                            Dim path As String = ctx.Request.Url.AbsolutePath
+                            If path.StartsWith("/slow") Then Threading.Thread.Sleep(500)
+                            If Pages.ContainsKey(path) Then
+                                Dim ext As String = IO.Path.GetExtension(path)
+                                ctx.Response.ContentType = If(ext = ".html", "text/html", If(ext = ".css", "text/css", "image/png"))
+                                ctx.Response.OutputStream.Write(Pages(path), 0, Pages(path).Length)
+                            Else
+                                ctx.Response.StatusCode = 404
+                            End If
+                            Threading.Interlocked.Decrement(OpenNow)
+                            ctx.Response.Close()
+                        End Sub)
                 Loop
             End Sub)
         serve.IsBackground = True
@@ -80,6 +91,40 @@ Public Class UrlCheckTests
         Dim saved As String = File.ReadAllText(IO.Path.Combine(site, "index.html"))
         Assert.DoesNotContain("http://", saved)
         Assert.Contains("href=""../" & New Uri(top).Authority & "/page2.html""", saved)
+    End Sub
+
+    <Fact>
+    Public Sub RootRelativeLinkResolvesAgainstHostAndPort()
+        Dim top As String = StartSite()
+        Pages("/rootrel.html") = Text.Encoding.UTF8.GetBytes(
+            "<html><head><title>Root</title></head><body><a href=""/page2.html"">Two</a> <a href=""missing.html"">Broken</a></body></html>")
+        Dim dtt As DataTable = Crawl(top & "rootrel.html")
+
+        Assert.Equal("○", dtt.Rows.Find(top & "rootrel.html")("Sts"))
+        Assert.Equal("○", dtt.Rows.Find(top & "page2.html")("Sts"))
+        Assert.Equal("Second", dtt.Rows.Find(top & "page2.html")("Ttl"))
+        Assert.Equal("×", dtt.Rows.Find(top & "missing.html")("Sts"))
+    End Sub
+
+    <Fact>
+    Public Sub WebThreadNumLimitsTheDownloadsAtATime()
+        Dim top As String = StartSite()
+        Dim links As String = ""
+        For i As Integer = 1 To 4
+            Pages("/slow" & i & ".html") = Text.Encoding.UTF8.GetBytes("<html><head><title>Slow " & i & "</title></head></html>")
+            links &= "<a href=""slow" & i & ".html"">" & i & "</a>"
+        Next
+        Pages("/slow.html") = Text.Encoding.UTF8.GetBytes("<html><head><title>Slow</title></head><body>" & links & "</body></html>")
+        UrlCheckClass.WebThreadNum = 1
+        MaxOpen = 0
+        Dim dtt As DataTable = Crawl(top & "slow.html")
+        UrlCheckClass.WebThreadNum = 4
+
+        Assert.Equal(5, dtt.Rows.Count)
+        For Each r As DataRow In dtt.Rows
+            Assert.Equal("○", r("Sts"))
+        Next
+        Assert.Equal(1, MaxOpen)
     End Sub
 
     <Fact>
