@@ -7,6 +7,9 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub ListView1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.SelectedIndexChanged
 
+        ' The old selection is let go before the text is replaced (Mono paints it against the new text).
+        RichTextBox1.SelectionLength = 0
+
         'URLボタン・コピー制御
         Dim intCheck6 As Integer
         If ListView1.SelectedItems.Count = 0 Then
@@ -136,6 +139,7 @@ Partial Public Class Form1
     ''' for every selection.
     ''' </summary>
     Private Sub ListView2_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView2.SelectedIndexChanged
+        RichTextBox2.SelectionLength = 0
         If ListView2.SelectedItems.Count = 0 Then
             RichTextBox2.Text = vbNullString
             Button2.Enabled = False
@@ -237,6 +241,7 @@ Partial Public Class Form1
     ''' this tab.
     ''' </summary>
     Private Sub ListView3_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView3.SelectedIndexChanged
+        RichTextBox3.SelectionLength = 0
         If ListView3.SelectedItems.Count = 0 Then
             RichTextBox3.Text = vbNullString
             MenuItem13.Enabled = False
@@ -386,6 +391,8 @@ Partial Public Class Form1
                 End If
             End If
         ElseIf TabControl1.SelectedIndex = 1 Then
+            ' Mono draws no column header for a list laid out while its tab was hidden; EndUpdate lays it out again.
+            ListView2.EndUpdate()
             If Val(Label6.Text) = 0 Then
                 MenuItem8.Enabled = False
                 MenuItem9.Enabled = False
@@ -432,6 +439,7 @@ Partial Public Class Form1
                 コピーパスワードPToolStripMenuItem.Enabled = False
             End If
         ElseIf TabControl1.SelectedIndex = 2 Then
+            ListView3.EndUpdate()
             If Val(Label9.Text) = 0 Then
                 MenuItem8.Enabled = False
                 MenuItem9.Enabled = False

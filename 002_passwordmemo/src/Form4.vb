@@ -467,7 +467,7 @@ Public Class Form4
         End If
     End Sub
     'Noを選択したとき、全ての情報を更新する
-    Private Sub ComboBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox1.TextChanged
+    Private Sub ComboBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox1.TextChanged, ComboBox1.SelectedIndexChanged
         Dim j As Integer
         For j = 1 To Form.ListView1.SelectedItems.Count
             Dim LVlist As New ListViewItem

@@ -435,7 +435,7 @@ Public Class frmUpdate2
     ''' The chosen ID is matched against the text of each selected item. The first match fills the
     ''' fields and records intIndex; with no match, the fields and intIndex stay as they were.
     ''' </summary>
-    Private Sub ComboBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox1.TextChanged
+    Private Sub ComboBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox1.TextChanged, ComboBox1.SelectedIndexChanged
         Dim i As Integer
         For i = 1 To Form.ListView2.SelectedItems.Count
             Dim item As ListViewItem = New ListViewItem()

@@ -38,6 +38,32 @@ Public Class MainWindowTests
             End Sub)
     End Sub
 
+    ' A word selected in a note scrolled sideways, then another record: the program goes on running.
+    <Fact>
+    Public Sub ANoteSelectionDoesNotOutliveTheNextRecordsNote()
+        StartedDatabase()
+        Dim note As String = String.Join(" ", Enumerable.Repeat("word", 80)) & " http://alpha.example/login"
+        Sql("INSERT INTO PPP(HOSUTO,HOSUTO4,HOSUTO5,HOSUTO12) VALUES('Alpha',?,'2026/01/01','9999')", note)
+        Sql("INSERT INTO PPP(HOSUTO,HOSUTO4,HOSUTO5,HOSUTO12) VALUES('Bravo Shop','ok','2026/01/01','9999')")
+        Dim main As Form1 = StartMain()
+        Dim errors As New List(Of Exception)
+        Dim record As Threading.ThreadExceptionEventHandler = Sub(s, e) errors.Add(e.Exception)
+        AddHandler Application.ThreadException, record
+        Run(Sub()
+                main.ListView1.Items(0).Selected = True
+                main.RichTextBox1.Select(note.Length - 26, 26)
+                main.Refresh()
+                main.ListView1.Items(0).Selected = False
+                main.ListView1.Items(1).Selected = True
+                main.Refresh()
+                Application.DoEvents()
+                Assert.Equal("ok", main.RichTextBox1.Text)
+                main.Close()
+            End Sub)
+        RemoveHandler Application.ThreadException, record
+        Assert.Empty(errors)
+    End Sub
+
     ' Column 0 compares as numbers, 5 as dates and 1 to 4 and 6 as text; other columns keep the order.
     <Fact>
     Public Sub TheComparerReadsEachColumnByItsKind()

@@ -104,6 +104,46 @@ Public Class RecordTests
         Assert.Empty(Messages.Where(Function(m) Not m.Contains("完了")))
     End Sub
 
+    ' With two records selected, the No chosen in the update dialog is the record shown and saved.
+    <Fact>
+    Public Sub UpdateOfSeveralRecordsShowsAndSavesTheChosenNo()
+        StartedDatabase()
+        For Each name As String In New String() {"GoodMail", "MyBank"}
+            Sql("INSERT INTO PPP(HOSUTO,HOSUTO2,HOSUTO3,HOSUTO5,HOSUTO7,HOSUTO12) VALUES(?,?,'pw','2026/01/01','','9999')", name, name & "-id")
+            Sql("INSERT INTO PPP2(HOSUTO,HOSUTO5,HOSUTO6,HOSUTO7,HOSUTO12) VALUES(?,'2026/01/01','http://a.example/','','9999')", name)
+        Next
+        Dim main As Form1 = StartMain()
+        Dim shown As New List(Of String)
+        Expect(Of Form4)(Sub(f)
+                             f.ComboBox1.SelectedIndex = 1
+                             shown.Add(f.TextBox1.Text)
+                             f.TextBox3.Text = "new"
+                             f.Button1.PerformClick()
+                             f.Close()
+                         End Sub)
+        Expect(Of frmUpdate2)(Sub(f)
+                                  f.ComboBox1.SelectedIndex = 1
+                                  shown.Add(f.TextBox1.Text)
+                                  f.TextBox5.Text = "http://b.example/"
+                                  f.Button1.PerformClick()
+                                  f.Close()
+                              End Sub)
+        Run(Sub()
+                For tab As Integer = 0 To 1
+                    main.TabControl1.SelectedIndex = tab
+                    For Each item As ListViewItem In New ListView() {main.ListView1, main.ListView2}(tab).Items
+                        item.Selected = True
+                    Next
+                    main.ToolStripButton4.PerformClick()
+                Next
+                main.Close()
+            End Sub)
+        Assert.Equal(New String() {"MyBank", "MyBank"}, shown)
+        Assert.Equal(New String() {"GoodMail|GoodMail-id|pw", "MyBank|MyBank-id|new"}, Sql("SELECT HOSUTO||'|'||HOSUTO2||'|'||HOSUTO3 FROM PPP ORDER BY ID"))
+        Assert.Equal(New String() {"GoodMail|http://a.example/", "MyBank|http://b.example/"}, Sql("SELECT HOSUTO||'|'||HOSUTO6 FROM PPP2 ORDER BY ID"))
+        Assert.Empty(Messages.Where(Function(m) Not m.Contains("完了")))
+    End Sub
+
     <Fact>
     Public Sub TheGeneratedPasswordLandsInTheCallersFieldAndTheMaskFollowsTheSetting()
         StartedDatabase()
