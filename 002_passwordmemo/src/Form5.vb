@@ -26,7 +26,7 @@ Public Class Form5
             If caption.StartsWith("?") Then
                 Settings(i) = New CheckBox With {.Text = caption.Substring(1), .Location = New Point(x, y), .Size = New Size(340, 20)}
             Else
-                Controls.Add(New Label With {.Text = caption, .Location = New Point(x, y + 3), .Size = New Size(120, 12)})
+                Controls.Add(New Label With {.Text = caption, .Location = New Point(x, y + 3), .AutoSize = True})
                 Settings(i) = New TextBox With {.Location = New Point(x + 125, y), .Size = New Size(210, 19)}
                 If caption.Contains("パスワード") Then CType(Settings(i), TextBox).PasswordChar = "*"c
             End If

@@ -14,7 +14,7 @@ Public Class Form8
 
     Public Sub New()
         MyBase.New()
-        Label1 = New Label With {.Text = "キーワード", .Location = New Point(12, 15), .Size = New Size(70, 12)}
+        Label1 = New Label With {.Text = "キーワード", .Location = New Point(12, 15), .AutoSize = True}
         TextBox1 = New TextBox With {.Location = New Point(85, 12), .Size = New Size(220, 19)}
         Button1 = New Button With {.Text = "検索", .Location = New Point(149, 44), .Size = New Size(75, 23)}
         Button2 = New Button With {.Text = "閉じる", .Location = New Point(230, 44), .Size = New Size(75, 23)}

@@ -21,7 +21,7 @@ Public Class frmAutoAnAbout
         Me.SuspendLayout()
         For i As Integer = 0 To 39
             Dim x As Integer = If(i < 20, 12, 352), y As Integer = 12 + 24 * (i Mod 20)
-            Controls.Add(New Label With {.Text = Captions(i), .Location = New Point(x, y + 3), .Size = New Size(130, 12)})
+            Controls.Add(New Label With {.Text = Captions(i), .Location = New Point(x, y + 3), .AutoSize = True})
             Codes(i) = New TextBox With {.Location = New Point(x + 135, y), .Size = New Size(190, 19)}
             Controls.Add(Codes(i))
         Next

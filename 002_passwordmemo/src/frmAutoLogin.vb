@@ -15,8 +15,8 @@ Public Class frmAutoLogin
         ListView1.Columns.Add("name", 180)
         ListView1.Columns.Add("type", 150)
         Button1 = New Button With {.Text = "name「ID」", .Location = New Point(12, 222), .Size = New Size(85, 23)}
-        Button2 = New Button With {.Text = "name「パスワード」", .Location = New Point(103, 222), .Size = New Size(115, 23)}
-        Button3 = New Button With {.Text = "type「ログイン」", .Location = New Point(224, 222), .Size = New Size(100, 23)}
+        Button2 = New Button With {.Text = "name「パスワード」", .Location = New Point(103, 222), .Size = New Size(140, 23)}
+        Button3 = New Button With {.Text = "type「ログイン」", .Location = New Point(249, 222), .Size = New Size(100, 23)}
         Button4 = New Button With {.Text = "閉じる", .Location = New Point(297, 252), .Size = New Size(75, 23)}
         Controls.AddRange(New Control() {ListView1, Button1, Button2, Button3, Button4})
         Me.ClientSize = New Size(384, 285)

@@ -12,14 +12,14 @@ Partial Class frmPassOpen
         Me.Button1 = New System.Windows.Forms.Button
         Me.Button2 = New System.Windows.Forms.Button
         Me.Label3.Location = New System.Drawing.Point(12, 9)
-        Me.Label3.Size = New System.Drawing.Size(260, 12)
+        Me.Label3.AutoSize = True
         Me.Label1.Location = New System.Drawing.Point(12, 36)
-        Me.Label1.Size = New System.Drawing.Size(70, 12)
+        Me.Label1.AutoSize = True
         Me.Label1.Text = "ID"
         Me.TextBox1.Location = New System.Drawing.Point(90, 33)
         Me.TextBox1.Size = New System.Drawing.Size(185, 19)
         Me.Label2.Location = New System.Drawing.Point(12, 61)
-        Me.Label2.Size = New System.Drawing.Size(70, 12)
+        Me.Label2.AutoSize = True
         Me.Label2.Text = "パスワード"
         Me.TextBox2.Location = New System.Drawing.Point(90, 58)
         Me.TextBox2.Size = New System.Drawing.Size(185, 19)

@@ -9,7 +9,7 @@ Partial Class frmPassOpen2
         Me.Button1 = New System.Windows.Forms.Button
         Me.Button2 = New System.Windows.Forms.Button
         Me.Label1.Location = New System.Drawing.Point(12, 15)
-        Me.Label1.Size = New System.Drawing.Size(90, 12)
+        Me.Label1.AutoSize = True
         Me.Label1.Text = "第2パスワード"
         Me.TextBox1.Location = New System.Drawing.Point(105, 12)
         Me.TextBox1.Size = New System.Drawing.Size(170, 19)
