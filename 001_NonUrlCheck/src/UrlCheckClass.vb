@@ -305,7 +305,7 @@ Public Class UrlCheckClass
                 If itg0 >= 0 Then
                     ' The '>' is searched from itg3, not from the '<'. When the first '>' lies
                     ' before the '<', scanning resumes at the '<' so the next pass pairs it with a
-                    ' later '>'.
+                    ' later '>'. A '<' with no '>' after it ends the scan of this text.
                     itg1 = Html0.IndexOf(">", itg3)
                     If itg1 >= 0 And itg1 > itg0 Then
                         Dim chmk As String, chmi As String, chml As String
@@ -336,8 +336,10 @@ Public Class UrlCheckClass
                             itm(UBound(itm)) = ""
                         End If
 
-                    Else
+                    ElseIf itg1 >= 0 Then
                         itg3 = itg0
+                    Else
+                        itg3 = Html0.Length
                     End If
                 Else
                     ' Appending itd adds more '<' to scan, and itd is cleared, so this branch runs
@@ -449,8 +451,8 @@ Public Class UrlCheckClass
                     ' For file addresses a link counts as relative unless it starts with "//", has
                     ' a drive letter ("C:") or contains "://".
                     If uri_fil.Scheme = "file" Then
-                        If u_t_c(0).Substring(0, 2) <> "//" And _
-                                u_t_c(0).Substring(1, 1) <> ":" And _
+                        If Left(u_t_c(0), 2) <> "//" And _
+                                Mid(u_t_c(0), 2, 1) <> ":" And _
                                 u_t_c(0).IndexOf("://") < 0 Then
                             If u_t_c(0).Substring(0, 1) = "/" Then u_t_c(0) = u_t_c(0).Substring(1)
                             u_t_c(0) = udir_fil & u_t_c(0)
@@ -485,7 +487,7 @@ Public Class UrlCheckClass
                         Dim url_ As String = ""
                         If hrf_u_t_c(0).Substring(hrf_u_t_c(0).Length - 1, 1) = "/" Then
                             url_ = hrf_u_t_c(0) & DefaultIndex
-                        ElseIf hrf_u_t_c(0).Substring(hrf_u_t_c(0).Length - len, len) = DefaultIndex0 Then
+                        ElseIf Right(hrf_u_t_c(0), len) = DefaultIndex0 Then
                             url_ = hrf_u_t_c(0).Substring(0, hrf_u_t_c(0).Length - len)
                         End If
 
@@ -636,8 +638,10 @@ Public Class UrlCheckClass
                 End If
             End If
         Catch ex As Exception
-            ' On error the address is returned as far as it was processed.
+            ' On error the start address (res set) is returned as far as it was processed; for
+            ' a link the error is passed on, so that its caller blanks it.
             WriteTraceLog(sclassname & "." & sprocedure, ex)
+            If res = False Then Throw
         End Try
 
         Return url

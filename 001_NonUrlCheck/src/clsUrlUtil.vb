@@ -19,7 +19,8 @@ Class clsUrlUtil
         rque1 = uri.Query
         rque2 = QueryToLocal(rque1)
         If rque1 <> rque2 Then
-            rel_fil = Replace(rel_fil, rque1, rque2)
+            ' rel_fil is decoded already, so the query is replaced in its decoded form.
+            rel_fil = Replace(rel_fil, HttpUtility.UrlDecode(rque1), HttpUtility.UrlDecode(rque2))
         End If
         fpath = savDir & "\" & rel_fil
         fpath = Replace(fpath, "/", "\")

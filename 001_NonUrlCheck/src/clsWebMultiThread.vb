@@ -49,7 +49,7 @@ Class clsWebMultiThread
 		Dim nowMethod As String = thisMthNam.Name
 
 		Try
-			SyncLock clsWebMultiVal.WMultiVal
+			SyncLock clsWebMultiVal.WMultiLock
 				Dim buf As String = System.AppDomain.CurrentDomain.BaseDirectory
 				System.IO.Directory.SetCurrentDirectory(buf)
 				MinEnd = -1
@@ -76,7 +76,7 @@ Class clsWebMultiThread
 		Dim nowMethod As String = thisMthNam.Name
 
 		Try
-			SyncLock clsWebMultiVal.WMultiVal
+			SyncLock clsWebMultiVal.WMultiLock
 				' If urls is empty, UBound(urls) is -1 and the ReDim keeps the current size.
 				Dim idxBase As Integer = UBound(clsWebMultiVal.WMultiVal) + 1
 				ReDim Preserve clsWebMultiVal.WMultiVal(idxBase + UBound(urls))
@@ -265,7 +265,7 @@ Class clsWebMultiThread
 						Exit While
 					End If
 
-					SyncLock clsWebMultiVal.WMultiVal
+					SyncLock clsWebMultiVal.WMultiLock
 
 						'はみ出しているデータがあれば最低サイズを更新
 						For ii = MinEnd + 1 To UBound(clsWebMultiVal.WMultiVal)
@@ -502,6 +502,7 @@ Class clsWebMultiThread
 									Exit For
 								End If
 							Next
+							Bmp.Dispose()
 						Catch ex As Exception
 							'何もしません
 						End Try
@@ -659,25 +660,30 @@ Class clsWebMultiThread
 				ReDim dat(-1)
 			End If
 			Try
-				clsWebMultiVal.WMultiVal(WbmIdx).uch = uch
-				clsWebMultiVal.WMultiVal(WbmIdx).res = lcl
-				clsWebMultiVal.WMultiVal(WbmIdx).ctp = typ
-				clsWebMultiVal.WMultiVal(WbmIdx).dat = dat
-				' etm is written last so that a reader seeing etm > 0 also sees uch, res, ctp and
-				' dat filled in. ztm is left 0 here; Success or Abort sets it later.
-				clsWebMultiVal.WMultiVal(WbmIdx).etm = Now.Ticks()
+				' Under the lock, so that AddUrls does not copy the array meanwhile and lose these.
+				SyncLock clsWebMultiVal.WMultiLock
+					clsWebMultiVal.WMultiVal(WbmIdx).uch = uch
+					clsWebMultiVal.WMultiVal(WbmIdx).res = lcl
+					clsWebMultiVal.WMultiVal(WbmIdx).ctp = typ
+					clsWebMultiVal.WMultiVal(WbmIdx).dat = dat
+					' etm is written last so that a reader seeing etm > 0 also sees uch, res, ctp and
+					' dat filled in. ztm is left 0 here; Success or Abort sets it later.
+					clsWebMultiVal.WMultiVal(WbmIdx).etm = Now.Ticks()
+				End SyncLock
 			Catch ex As Exception
 				Exit Try
 			End Try
 		Catch ex As Exception
 			Try
-				' An exception already set by Abort or by the timeout check is kept, so the
-				' reported reason is the forced stop rather than the abort it caused.
-				If clsWebMultiVal.WMultiVal(WbmIdx).exc Is Nothing Then
-					clsWebMultiVal.WMultiVal(WbmIdx).exc = ex
-				End If
-				clsWebMultiVal.WMultiVal(WbmIdx).etm = Now.Ticks()
-				clsWebMultiVal.WMultiVal(WbmIdx).ztm = Now.Ticks()
+				SyncLock clsWebMultiVal.WMultiLock
+					' An exception already set by Abort or by the timeout check is kept, so the
+					' reported reason is the forced stop rather than the abort it caused.
+					If clsWebMultiVal.WMultiVal(WbmIdx).exc Is Nothing Then
+						clsWebMultiVal.WMultiVal(WbmIdx).exc = ex
+					End If
+					clsWebMultiVal.WMultiVal(WbmIdx).etm = Now.Ticks()
+					clsWebMultiVal.WMultiVal(WbmIdx).ztm = Now.Ticks()
+				End SyncLock
 			Catch ex2 As Exception
 				Exit Try
 			End Try

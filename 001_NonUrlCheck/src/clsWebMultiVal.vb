@@ -26,6 +26,10 @@ Class clsWebMultiVal
     ''' times.
     ''' </summary>
     Public Shared WMultiVal() As WEBMULTI = {}     '結果取得クラス
+    ''' <summary>
+    ''' Guards WMultiVal. ReDim replaces the array, so the array itself cannot be the lock.
+    ''' </summary>
+    Public Shared ReadOnly WMultiLock As New Object
     Public Shared WMultiCan As Boolean = False 'キャンセルフラグ(True=キャンセルボタン押下)
     Public Shared WMultiEnd As Boolean = False 'メイン(全シーケンス終了)フラグ(True=終了)
 End Class

@@ -235,37 +235,37 @@ Module modJUDG
 
                 If i <= UBound(bytCode) - &H2 Then
 
-                    If bytCode(i + 1) = &H28 And bytCode(i + 1) <= &H42 Then
+                    If bytCode(i + 1) = &H28 And bytCode(i + 2) = &H42 Then
 
                         cm = JISMODE.asci
                         st = st + 6
                         i = i + &H2
 
-                    ElseIf bytCode(i + 1) = &H28 And bytCode(i + 1) <= &H4A Then
+                    ElseIf bytCode(i + 1) = &H28 And bytCode(i + 2) = &H4A Then
 
                         cm = JISMODE.roma
                         st = st + 6
                         i = i + &H2
 
-                    ElseIf bytCode(i + 1) = &H28 And bytCode(i + 1) <= &H49 Then
+                    ElseIf bytCode(i + 1) = &H28 And bytCode(i + 2) = &H49 Then
 
                         cm = JISMODE.kana
                         st = st + 6
                         i = i + &H2
 
-                    ElseIf bytCode(i + 1) = &H24 And bytCode(i + 1) <= &H40 Then
+                    ElseIf bytCode(i + 1) = &H24 And bytCode(i + 2) = &H40 Then
 
                         cm = JISMODE.kanO
                         st = st + 6
                         i = i + &H2
 
-                    ElseIf bytCode(i + 1) = &H24 And bytCode(i + 1) <= &H42 Then
+                    ElseIf bytCode(i + 1) = &H24 And bytCode(i + 2) = &H42 Then
 
                         cm = JISMODE.kanN
                         st = st + 6
                         i = i + &H2
 
-                    ElseIf bytCode(i + 1) = &H24 And bytCode(i + 1) <= &H44 Then
+                    ElseIf bytCode(i + 1) = &H24 And bytCode(i + 2) = &H44 Then
 
                         cm = JISMODE.kanH
                         st = st + 6
@@ -312,7 +312,7 @@ Module modJUDG
 
                     If i <= UBound(bytCode) - &H1 Then
 
-                        If (bytCode(i) >= &H21 And bytCode(i) <= &H7E) And (bytCode(i - 1) >= &H21 And bytCode(i - 1) <= &H7E) Then
+                        If (bytCode(i) >= &H21 And bytCode(i) <= &H7E) And (bytCode(i + 1) >= &H21 And bytCode(i + 1) <= &H7E) Then
 
                             st = st + 4
                             i = i + 1

@@ -127,6 +127,28 @@ Public Class UrlCheckTests
         Assert.Equal(1, MaxOpen)
     End Sub
 
+    ' A one-character link, a malformed address and a '<' after the last '>' on a local page.
+    <Fact>
+    Public Sub ALocalPageWithOddLinksKeepsItsOtherLinks()
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "nuc" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(dir)
+        File.WriteAllText(IO.Path.Combine(dir, "index.html"), "<html><head><title>Local</title></head><body><a href=""b"">B</a> " &
+            "<a href=""http://127.0.0.1:99999/x.html"">Bad</a> <a href=""page2.html"">Two</a></body></html> a < b")
+        File.WriteAllText(IO.Path.Combine(dir, "b"), "b")
+        File.WriteAllText(IO.Path.Combine(dir, "page2.html"), "<html><head><title>Second</title></head></html>")
+        Dim dtt As DataTable = Nothing
+        Dim worker As New Threading.Thread(Sub() dtt = Crawl(New Uri(IO.Path.Combine(dir, "index.html")).AbsoluteUri))
+        worker.IsBackground = True
+        worker.Start()
+        Assert.True(worker.Join(30000), "the crawl did not end")
+
+        Dim top As String = New Uri(dir & "/").AbsolutePath
+        Assert.Equal("○", dtt.Rows.Find(top & "index.html")("Sts"))
+        Assert.Equal("Second", dtt.Rows.Find(top & "page2.html")("Ttl"))
+        Assert.Equal("○", dtt.Rows.Find(top & "b")("Sts"))
+        Assert.Equal(3, dtt.Rows.Count)
+    End Sub
+
     <Fact>
     Public Sub JudgeCodeTellsTheJapaneseEncodings()
         Dim jp As String = "日本語のテキストです。パスワードメモ"
@@ -145,6 +167,8 @@ Public Class UrlCheckTests
         clsUrlUtil.RelFilQue("http://example.com/a.php?x=1&y=2", "save", "index.html", rel, q1, q2, fpath)
         Assert.Equal("?x=1&y=2", q1)
         Assert.Equal("_x=1_y=2", q2)
+        clsUrlUtil.RelFilQue("http://example.com/a.php?q=a%20b+c", "save", "index.html", rel, q1, q2, fpath)
+        Assert.Equal("save\example.com\a.php_q=a b c", fpath)
 
         Dim html As String = "<a href=""http://example.com/p.html"">p</a> <a href=""http://other.com/http://example.com/"">o</a>"
         Assert.Equal("<a href=""../example.com/p.html"">p</a> <a href=""http://other.com/http://example.com/"">o</a>",
