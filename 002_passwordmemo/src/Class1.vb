@@ -304,6 +304,7 @@ exit_LOGIN:
         End Try
     End Sub
     Private Sub ThreadWebDataGet()
+        Dim objIE As InternetExplorer = Nothing
         Try
             ' The host name is stored before the lookup, so it stays set even if a later step
             ' throws.
@@ -317,7 +318,7 @@ exit_LOGIN:
             Dim num As Integer
             Dim objCollection As IHTMLElementCollection
             Dim objDocument As HTMLDocument
-            Dim objIE As InternetExplorer          = New InternetExplorer()
+            objIE = New InternetExplorer()
             ' Hidden window; the page is only read, never shown.
             objIE.Visible = False
             objIE.Navigate("http://ipcheck.example/x/passwordmemo.cgi")
@@ -341,6 +342,9 @@ exit_LOGIN:
             Do While objIE.Busy
             Loop
         Catch e As Exception
+        Finally
+            ' The hidden browser is ended on every path, Exit Sub included.
+            If objIE IsNot Nothing Then objIE.Quit()
         End Try
     End Sub
 End Class

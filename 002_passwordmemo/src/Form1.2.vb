@@ -212,6 +212,8 @@ Partial Public Class Form1
                     strOpenBMailAddress = oleReader.GetString(25)
                 End If
             End While
+            ' The reader is closed before the connection runs another command.
+            oleReader.Close()
             'ID表示
             If strOpenIdVisible = VB.Constants.vbNullString Or strOpenIdVisible = "表示" Then
                 ListView1.Columns.Item(3).Width = 180

@@ -313,16 +313,15 @@ j1:     Dim openform As New Form5
                 Exit Sub
             End If
             ToolStripComboBox2.Items.Clear()
-            ' These loops stop when the index equals the number in Label2 and Label6, so that
-            ' number must not exceed ListView1.Items.Count or ListView2.Items.Count. A larger
-            ' count makes Item(intA) throw, and the window stays minimised and visible.
-            Do Until intA = Val(Label2.Text)
+            ' These loops run over the listed items. Label2 and Label6 also count the rows that
+            ' have no name and are not listed, so they cannot bound the loops.
+            Do Until intA = ListView1.Items.Count
                 ToolStripComboBox2.Items.Add(ListView1.Items.Item(intA).SubItems(2).Text)
                 intA = intA + 1
             Loop
             intA = 0
             ToolStripComboBox4.Items.Clear()
-            Do Until intA = Val(Label6.Text)
+            Do Until intA = ListView2.Items.Count
                 ToolStripComboBox4.Items.Add(ListView2.Items.Item(intA).SubItems(2).Text)
                 intA = intA + 1
             Loop

@@ -378,7 +378,7 @@ Partial Public Class Form1
                 '右クリックメニュー制御
                 変更UToolStripMenuItem.Enabled = True
                 削除DToolStripMenuItem.Enabled = True
-                コピーログイン画面のURLLToolStripMenuItem.Enabled = False
+                コピーログイン画面のURLLToolStripMenuItem.Enabled = ToolStripButton9.Enabled
                 If strOpenCbIdEnabled = vbNullString Or strOpenCbIdEnabled = "有効" Then
                     コピーIDIToolStripMenuItem.Enabled = True
                 Else

@@ -127,11 +127,10 @@ Partial Public Class Form1
 
     Private Sub ToolStripButton12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton12.Click
         If TabControl1.SelectedIndex = 0 Then
-            ' The label count sets the loop length, so it must equal the number of items in the
-            ' list, or Items(i) fails.
-            ToolStripProgressBar1.Maximum = Val(Label2.Text)
+            ' The listed items set the loop length; the count label also counts unlisted rows.
+            ToolStripProgressBar1.Maximum = ListView1.Items.Count
         ElseIf TabControl1.SelectedIndex = 1 Then
-            ToolStripProgressBar1.Maximum = Val(Label6.Text)
+            ToolStripProgressBar1.Maximum = ListView2.Items.Count
         ElseIf TabControl1.SelectedIndex = 2 Then
         End If
 
@@ -176,12 +175,10 @@ Partial Public Class Form1
                 End Try
 
                 Dim Web As System.Net.HttpWebRequest
-                If ddtext <> Nothing Then
-                    Web = CType(System.Net.WebRequest.Create(ddtext), System.Net.HttpWebRequest)
-                End If
                 Dim Response As System.Net.HttpWebResponse = Nothing
                 Try
                     If ddtext <> Nothing Then
+                        Web = CType(System.Net.WebRequest.Create(ddtext), System.Net.HttpWebRequest)
                         Response = CType(Web.GetResponse(), System.Net.HttpWebResponse)
                     End If
                     ' Reaching this point means the request returned a response without error. The
@@ -197,7 +194,16 @@ Partial Public Class Form1
 
                     ElseIf TabControl1.SelectedIndex = 2 Then
                     End If
+                Catch ex As UriFormatException
+                    ' An address that is not a valid URI is a broken link too.
+                    If TabControl1.SelectedIndex = 0 Then
+                        ListView1.Items(i).BackColor = Color.Red
+                    ElseIf TabControl1.SelectedIndex = 1 Then
+                        ListView2.Items(i).BackColor = Color.Red
+                    End If
                 Catch ex As System.Net.WebException
+                    ' The error's response is closed too, freeing its connection.
+                    If ex.Response IsNot Nothing Then ex.Response.Close()
                     ' Only these three failures mark the row red, known by the Japanese message texts
                     ' or by the status; any other WebException removes it like a working link.
                     If ex.Message = "リモート サーバーがエラーを返しました: (404) 見つかりません" Or ex.Message.Contains("リモート名を解決できませんでした") Or ex.Message.Contains("リモート サーバーに接続できません。") _

@@ -61,6 +61,8 @@ Public Class frmRecordAbout
                     Else   ''ロックの時、パスワードは表示
                         item.SubItems.Add(oleReader.GetString(2))
                     End If
+                Else
+                    item.SubItems.Add("")
                 End If
 
                 '[パス2表示]
@@ -74,6 +76,8 @@ Public Class frmRecordAbout
                     Else   ''ロックの時、パスワードは表示
                         item.SubItems.Add(oleReader.GetString(3))
                     End If
+                Else
+                    item.SubItems.Add("")
                 End If
                 item.SubItems.Add(oleReader.GetString(4))
                 ' The integer key goes into the width-0 AutoNo column as text, and the delete
@@ -264,6 +268,8 @@ Public Class frmRecordAbout
                     Else   ''ロックの時、パスワードは表示
                         item.SubItems.Add(oleReader.GetString(2))
                     End If
+                Else
+                    item.SubItems.Add("")
                 End If
 
                 '[パス2表示]
@@ -277,12 +283,15 @@ Public Class frmRecordAbout
                     Else   ''ロックの時、パスワードは表示
                         item.SubItems.Add(oleReader.GetString(3))
                     End If
+                Else
+                    item.SubItems.Add("")
                 End If
                 item.SubItems.Add(oleReader.GetString(4))
                 item.SubItems.Add(oleReader.GetInt32(6))
                 If oleReader.GetString(5) = "1" Then ''固定された行は色をつける
                     item.ForeColor = Color.Red
                 End If
+                item.ToolTipText = oleReader.GetString(0)
 
                 ListView1.Items.Add(item)
 
@@ -396,6 +405,8 @@ Public Class frmRecordAbout
                     Else   ''ロックの時、パスワードは表示
                         item.SubItems.Add(oleReader.GetString(2))
                     End If
+                Else
+                    item.SubItems.Add("")
                 End If
 
                 '[パス2表示]
@@ -409,12 +420,15 @@ Public Class frmRecordAbout
                     Else   ''ロックの時、パスワードは表示
                         item.SubItems.Add(oleReader.GetString(3))
                     End If
+                Else
+                    item.SubItems.Add("")
                 End If
                 item.SubItems.Add(oleReader.GetString(4))
                 item.SubItems.Add(oleReader.GetInt32(6))
                 If oleReader.GetString(5) = "1" Then ''固定された行は色をつける
                     item.ForeColor = Color.Red
                 End If
+                item.ToolTipText = oleReader.GetString(0)
 
                 ListView1.Items.Add(item)
 

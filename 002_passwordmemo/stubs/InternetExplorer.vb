@@ -108,6 +108,11 @@ Namespace Global.SHDocVw
             Load(New Uri(url), Nothing)
         End Sub
 
+        ' Ends the browser: its page is let go.
+        Public Sub Quit()
+            Document = Nothing
+        End Sub
+
         ' Loads the page, posting data when it is given, and makes the answer the document.
         Friend Sub Load(ByVal url As Uri, ByVal data As String)
             Busy = True

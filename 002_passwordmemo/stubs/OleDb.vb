@@ -108,6 +108,10 @@ Namespace Global.System.Data.OleDb
             Return Reader.Read()
         End Function
 
+        Public Sub Close()
+            Reader.Close()
+        End Sub
+
         Public Function IsDBNull(ByVal i As Integer) As Boolean
             Return Reader.IsDBNull(i)
         End Function

@@ -105,14 +105,18 @@ Public Class LoginTests
             End Sub)
     End Sub
 
+    ' A row without an ID keeps its key in the hidden column, on opening and after a delete.
     <Fact>
     Public Sub AHistoryRowIsDeletedAfterTheQuestion()
         StartedDatabase()
         Assert.Single(Sql("SELECT ID FROM RECORD"))
+        Sql("INSERT INTO RECORD(HOSUTO,HOSUTO2,HOSUTO3,HOSUTO4,HOSUTO5,HOSUTO6) VALUES('old','',NULL,'pw','2026/01/01','0')")
         Expect(Of frmRecordAbout)(Sub(f)
-                                      f.ListView1.Items(1).Selected = True
+                                      Assert.Equal("2", f.ListView1.Items(1).SubItems(5).Text)
+                                      f.ListView1.Items(2).Selected = True
                                       f.Button2.PerformClick()
-                                      Assert.Equal(1, f.ListView1.Items.Count)
+                                      Assert.Equal(2, f.ListView1.Items.Count)
+                                      Assert.Equal("2", f.ListView1.Items(1).SubItems(5).Text)
                                       f.Close()
                                   End Sub)
         ExpectMessage("Yes")
@@ -122,7 +126,7 @@ Public Class LoginTests
                 main.Show()
                 main.Close()
             End Sub)
-        Assert.Equal(New String() {"2"}, Sql("SELECT ID FROM RECORD"))
+        Assert.Equal(New String() {"2", "3"}, Sql("SELECT ID FROM RECORD"))
     End Sub
 
     ' The stored global address (column 19) turns the login to the global ID and password when the

@@ -99,8 +99,9 @@ Public Class MainWindowTests
             End Sub)
     End Sub
 
-    ' The link check drops working addresses and marks 404s, unknown names and refused connections
-    ' red; an address without "http://" gets it added.
+    ' The link check drops working addresses and marks 404s, unknown names, refused connections and
+    ' malformed addresses red; an address without "http://" gets it added. A record without a name
+    ' is counted but not listed, and not checked.
     <Fact>
     Public Sub TheLinkCheckKeepsOnlyTheBrokenLinksInRed()
         Dim site As New Site()
@@ -110,19 +111,44 @@ Public Class MainWindowTests
         closed.Start()
         Dim refused As String = "http://127.0.0.1:" & CType(closed.LocalEndpoint, Net.IPEndPoint).Port & "/"
         closed.Stop()
-        For Each url As String In New String() {site.Url & "/ok.html", "127.0.0.1:" & site.Port & "/ok.html", site.Url & "/gone.html", refused, "http://no-such-host.invalid/"}
+        Sql("INSERT INTO PPP(HOSUTO,HOSUTO5,HOSUTO6,HOSUTO12) VALUES(NULL,'2026/01/01','http://unnamed.invalid/','9999')")
+        For Each url As String In New String() {site.Url & "/ok.html", "127.0.0.1:" & site.Port & "/ok.html", site.Url & "/gone.html", refused, "http://no-such-host.invalid/", "http://bad host/"}
             Sql("INSERT INTO PPP(HOSUTO,HOSUTO5,HOSUTO6,HOSUTO12) VALUES(?,'2026/01/01',?,'9999')", url, url)
         Next
         Dim main As Form1 = StartMain()
         Run(Sub() main.ToolStripButton12.PerformClick())
-        WaitFor(Function() main.Text = "パスワードメモ" AndAlso main.ListView1.Items.Count < 5)
+        WaitFor(Function() main.Text = "パスワードメモ" AndAlso main.ListView1.Items.Count < 6)
         Run(Sub()
-                Assert.Equal(New String() {site.Url & "/gone.html", refused, "http://no-such-host.invalid/"}, main.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(6).Text).ToArray)
+                Assert.Equal(New String() {site.Url & "/gone.html", refused, "http://no-such-host.invalid/", "http://bad host/"}, main.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(6).Text).ToArray)
                 Assert.All(main.ListView1.Items.Cast(Of ListViewItem), Sub(i) Assert.Equal(Drawing.Color.Red, i.BackColor))
-                Assert.Equal("3", main.Label2.Text)
+                Assert.Equal("5", main.Label2.Text)
                 main.Close()
             End Sub)
         Assert.Contains(site.Received, Function(r) r.StartsWith("GET /ok.html"))
+    End Sub
+
+    ' Minimized and answered Yes, the window goes to the tray, whose lists hold the named records.
+    <Fact>
+    Public Sub MinimizingPutsTheWindowInTheTrayWithTheNamedRecords()
+        StartedDatabase()
+        Sql("INSERT INTO PPP(HOSUTO,HOSUTO5,HOSUTO12) VALUES(NULL,'2026/01/01','9999')")
+        Sql("INSERT INTO PPP(HOSUTO,HOSUTO5,HOSUTO12) VALUES('Shop','2026/01/01','9999')")
+        Sql("INSERT INTO PPP2(HOSUTO,HOSUTO5,HOSUTO12) VALUES('News','2026/01/01','9999')")
+        Dim main As Form1 = StartMain()
+        Dim errors As New List(Of Exception)
+        Dim record As Threading.ThreadExceptionEventHandler = Sub(s, e) errors.Add(e.Exception)
+        AddHandler Application.ThreadException, record
+        ExpectMessage("Yes")
+        Run(Sub() main.WindowState = FormWindowState.Minimized)
+        WaitFor(Function() Not main.Visible OrElse errors.Count > 0)
+        RemoveHandler Application.ThreadException, record
+        Assert.Empty(errors)
+        Run(Sub()
+                Assert.Equal("Shop", String.Join(" ", main.ToolStripComboBox2.Items.Cast(Of Object)))
+                Assert.Equal("News", String.Join(" ", main.ToolStripComboBox4.Items.Cast(Of Object)))
+                Assert.True(main.NotifyIcon1.Visible)
+                main.Close()
+            End Sub)
     End Sub
 
     ' Auto-login fills the login page's fields named by the record and sends the form.
