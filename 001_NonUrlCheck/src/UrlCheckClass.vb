@@ -618,7 +618,7 @@ Public Class UrlCheckClass
                 End If
             Else
                 url = uri.AbsoluteUri
-                Dim int1 As String = (uri.Scheme & "://").Length
+                Dim int1 As Integer = (uri.Scheme & "://").Length
                 If url.Substring(int1).IndexOf("//") >= 0 Then
                     Dim int2 As Integer = url.Length - int1
                     Dim int3 As Integer = url.Substring(int1).IndexOf("?")
@@ -728,8 +728,8 @@ ERR0:
             Dim htm, int1 As Integer
             Dim htn As Integer
             Dim tg0 As String, tg1 As String, tg2 As String, tgp As String
-            Dim cns As String, int2 As String, int3 As String
-            Dim rs0 As String, int4 As String, rs1 As String
+            Dim cns As Integer, int2 As Integer, int3 As Integer
+            Dim rs0 As String, int4 As Integer, rs1 As Integer
 
             int1 = 0
             Do While int1 < vReturn.Length
@@ -803,8 +803,8 @@ ERR0:
                 Dim htm, int1 As Integer
                 Dim htn As Integer
                 Dim tg0 As String, tg1 As String, tg2 As String, tgp As String
-                Dim cns As String, int2 As String, int3 As String
-                Dim rs0 As String, int4 As String, rs1 As String
+                Dim cns As Integer, int2 As Integer, int3 As Integer
+                Dim rs0 As String, int4 As Integer, rs1 As Integer
 
                 int1 = 0
                 Do While int1 < vReturn.Length
@@ -882,7 +882,7 @@ ERR0:
             Dim html0 As String
             html0 = html
             Dim html1 As String = ""
-            Dim int1 As Integer, int2 As Integer, int3 As String
+            Dim int1 As Integer, int2 As Integer, int3 As Integer
 
             Dim str0 As String, str1 As String
             int1 = 0
@@ -960,17 +960,17 @@ ERR0:
         Dim vReturn As String = ""
 
         Try
-            Dim int0 As Integer, int1 As Integer, int2 As Integer, int3 As Integer, int4 As String, int5 As Integer
-            Dim int6 As Integer, str0 As String
+            Dim int0 As Integer, int1 As Integer, int2 As Integer, int3 As Integer, int5 As Integer
+            Dim int6 As Integer, str0 As String, str1 As String
             int0 = html.ToLower.IndexOf("<" & tag1)
             If int0 >= 0 Then
                 int5 = int0
                 Do
                     int1 = html.ToLower.IndexOf(tag2, int5)
                     If int1 >= 0 Then
-                        int4 = html.Substring(int1 - 1, 1).TrimStart
+                        str1 = html.Substring(int1 - 1, 1).TrimStart
                         str0 = html.Substring(int1 + tag2.Length).TrimStart
-                        If int4 = "" AndAlso _
+                        If str1 = "" AndAlso _
                             str0.Length > 0 AndAlso _
                             str0.Substring(0, 1) = "=" Then Exit Do
                         int5 = int1 + 1

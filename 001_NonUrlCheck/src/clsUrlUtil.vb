@@ -215,7 +215,7 @@ Class clsUrlUtil
                                         ByVal sep1 As String(), ByVal sep2 As String()) As String
         Dim htm As New StringBuilder(htm_org)
         Dim cut As New StringBuilder(src)
-        Dim lll As String = 0
+        Dim lll As Integer = 0
         Dim stp As Integer = 0
         Dim pos As Integer = IndexOfUrl(htm, cut, stp, lll)
         Dim pp As String
