@@ -19,8 +19,8 @@ Partial Public Class Form1
         ' intOpen2Check value of 2 after the prompt cancels the command.
         If strOpenPassIn2Visible = Nothing Or strOpenPassIn2Visible = "非表示" Then
         ElseIf strOpenPassword2 <> Nothing Then
-            Dim Form20 As frmPassOpen2 = New frmPassOpen2
-            Form20.ShowDialog()
+            Dim frmPassOpen2 As frmPassOpen2 = New frmPassOpen2
+            frmPassOpen2.ShowDialog()
             If intOpen2Check = 2 Then
                 Exit Sub
             End If
@@ -35,8 +35,8 @@ Partial Public Class Form1
     Private Sub 登録IToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 登録IToolStripMenuItem.Click
         If strOpenPassIn3Visible = Nothing Or strOpenPassIn3Visible = "非表示" Then
         ElseIf strOpenPassword2 <> Nothing Then
-            Dim Form20 As frmPassOpen2 = New frmPassOpen2
-            Form20.ShowDialog()
+            Dim frmPassOpen2 As frmPassOpen2 = New frmPassOpen2
+            frmPassOpen2.ShowDialog()
             If intOpen2Check = 2 Then
                 Exit Sub
             End If
@@ -63,8 +63,8 @@ Partial Public Class Form1
     Private Sub 変更UToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 変更UToolStripMenuItem.Click
         If strOpenPassIn4Visible = Nothing Or strOpenPassIn4Visible = "非表示" Then
         ElseIf strOpenPassword2 <> Nothing Then
-            Dim Form20 As frmPassOpen2 = New frmPassOpen2
-            Form20.ShowDialog()
+            Dim frmPassOpen2 As frmPassOpen2 = New frmPassOpen2
+            frmPassOpen2.ShowDialog()
             If intOpen2Check = 2 Then
                 Exit Sub
             End If
@@ -89,8 +89,8 @@ Partial Public Class Form1
     Private Sub 削除DToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 削除DToolStripMenuItem.Click
         If strOpenPassIn5Visible = Nothing Or strOpenPassIn5Visible = "非表示" Then
         ElseIf strOpenPassword2 <> Nothing Then
-            Dim Form20 As frmPassOpen2 = New frmPassOpen2
-            Form20.ShowDialog()
+            Dim frmPassOpen2 As frmPassOpen2 = New frmPassOpen2
+            frmPassOpen2.ShowDialog()
             If intOpen2Check = 2 Then
                 Exit Sub
             End If
@@ -347,8 +347,8 @@ Partial Public Class Form1
     Private Sub 検索SToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 検索SToolStripMenuItem.Click
         If strOpenPassIn6Visible = Nothing Or strOpenPassIn6Visible = "非表示" Then
         ElseIf strOpenPassword2 <> Nothing Then
-            Dim Form20 As frmPassOpen2 = New frmPassOpen2
-            Form20.ShowDialog()
+            Dim frmPassOpen2 As frmPassOpen2 = New frmPassOpen2
+            frmPassOpen2.ShowDialog()
             If intOpen2Check = 2 Then
                 Exit Sub
             End If

@@ -457,23 +457,23 @@ Partial Public Class Form1
         ' Each tab opens its own add form. When the selected index is outside 0 to 2, nothing
         ' opens.
         If TabControl1.SelectedIndex = 0 Then
-            Dim frm2 As New Form2
+            Dim frm As New Form2
             Form = Me
-            frm2.ShowDialog()
+            frm.ShowDialog()
         ElseIf TabControl1.SelectedIndex = 1 Then
-            Dim frm7 As New frmTouroku2
+            Dim frm As New frmTouroku2
             Form = Me
-            frm7.ShowDialog()
+            frm.ShowDialog()
         ElseIf TabControl1.SelectedIndex = 2 Then
-            Dim frm9 As New frmTouroku3
+            Dim frm As New frmTouroku3
             Form = Me
-            frm9.ShowDialog()
+            frm.ShowDialog()
         End If
     End Sub
     Private Sub MenuItem20_Click(sender As Object, e As EventArgs) Handles MenuItem20.Click
-        Dim frm11 As New frmHerupu
+        Dim frm As New frmHerupu
         Form = Me
-        frm11.ShowDialog()
+        frm.ShowDialog()
     End Sub
     Private Sub MenuItem5_Click(sender As Object, e As EventArgs) Handles MenuItem5.Click
         Cursor.Current = Cursors.WaitCursor
@@ -655,17 +655,17 @@ Partial Public Class Form1
         ' Each tab opens its own edit form. When the selected index is outside 0 to 2, nothing
         ' opens.
         If TabControl1.SelectedIndex = 0 Then
-            Dim frm4 As New Form4
+            Dim frm As New Form4
             Form = Me
-            frm4.ShowDialog()
+            frm.ShowDialog()
         ElseIf TabControl1.SelectedIndex = 1 Then
-            Dim frm8 As New frmUpdate2
+            Dim frm As New frmUpdate2
             Form = Me
-            frm8.ShowDialog()
+            frm.ShowDialog()
         ElseIf TabControl1.SelectedIndex = 2 Then
-            Dim frm10 As New frmUpdate3
+            Dim frm As New frmUpdate3
             Form = Me
-            frm10.ShowDialog()
+            frm.ShowDialog()
         End If
     End Sub
 End Class

@@ -697,9 +697,9 @@ Partial Public Class Form1
             End If
         End If
 
-        Dim AboutBox1 As New frmAutoAnAbout
+        Dim frmAutoAnAbout As New frmAutoAnAbout
         Module1.Form = Me
-        AboutBox1.ShowDialog()
+        frmAutoAnAbout.ShowDialog()
 
 
     End Sub

@@ -314,9 +314,9 @@ Public Class Form4
             ' 9999 stays the sort group when no KKK row matches the chosen category, including the
             ' blank one. With several matches the last row read wins. The value read is text and
             ' is converted to Integer here, so a non-numeric one throws into the catch.
-            Dim strHostuto12 As Integer = 9999
+            Dim intHosuto12 As Integer = 9999
             Do While oleReader.Read()
-                strHostuto12 = oleReader.GetString(1) 'ホスト名並び順
+                intHosuto12 = oleReader.GetString(1) 'ホスト名並び順
             Loop
             ' OleDb binds "?" placeholders by position, not by name, so the AddWithValue calls
             ' below must stay in the same order as the SET list, with the ID last for the WHERE
@@ -337,7 +337,7 @@ Public Class Form4
             oleCmd.Parameters.AddWithValue("HOSUTO9", TextBox7.Text.Trim)
             oleCmd.Parameters.AddWithValue("HOSUTO10", TextBox8.Text.Trim)
             oleCmd.Parameters.AddWithValue("HOSUTO11", TextBox4.Text.Trim)
-            oleCmd.Parameters.AddWithValue("HOSUTO12", CStr(strHostuto12))
+            oleCmd.Parameters.AddWithValue("HOSUTO12", CStr(intHosuto12))
             ' CInt holds because ComboBox1 only lists IDs taken from the main list's first column.
             oleCmd.Parameters.AddWithValue("ID", CInt(ComboBox1.Text))
             oleCmd.ExecuteNonQuery()

@@ -415,13 +415,13 @@ Public Class frmTouroku3
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
 
-        Dim f_Form7_FormT3 As New Form7
+        Dim frm As New Form7
 
         ' Both are set before the modal ShowDialog call, so they hold these values while Form7 is
         ' open.
         intCheck = 3
         FormT3 = Me
-        f_Form7_FormT3.ShowDialog()
+        frm.ShowDialog()
 
     End Sub
 

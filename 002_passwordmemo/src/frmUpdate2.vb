@@ -324,7 +324,7 @@ Public Class frmUpdate2
         Try
 
             Dim dt As DateTime = Nothing
-            Dim stridx As Integer
+            Dim intHosuto12 As Integer
             ' Comparing a string to Nothing in VB treats Nothing as empty, so a name or URL made
             ' only of spaces is rejected too.
             If Me.TextBox1.Text.Trim = Nothing Or Me.TextBox5.Text.Trim = Nothing Then
@@ -346,13 +346,13 @@ Public Class frmUpdate2
 
             ' 9999 is kept when no KKK2 row has this category, which includes the blank first
             ' entry of ComboBox2. When several rows match, the last one read wins.
-            stridx = 9999
+            intHosuto12 = 9999
 
             While (oleReader.Read())
 
                 ' Column 1 of KKK2 must hold numeric text. Anything else makes CInt throw, and the
                 ' UPDATE is never run.
-                stridx = CInt((oleReader.GetString(1)))
+                intHosuto12 = CInt(oleReader.GetString(1))
 
             End While
             '表更新処理
@@ -365,7 +365,7 @@ Public Class frmUpdate2
             oleCmd.Parameters.AddWithValue("@HOSUTO11", Me.TextBox4.Text.Trim)
             ' HOSUTO12 is stored as text, and the reload orders by it as text, so "10" sorts
             ' before "9".
-            oleCmd.Parameters.AddWithValue("@HOSUTO12", CStr(stridx))
+            oleCmd.Parameters.AddWithValue("@HOSUTO12", CStr(intHosuto12))
             oleCmd.Parameters.AddWithValue("@ID", CInt(Me.ComboBox1.Text))
             oleCmd.ExecuteNonQuery()
 

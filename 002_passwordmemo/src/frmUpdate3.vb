@@ -54,7 +54,7 @@ Public Class frmUpdate3
             End If
             Dim dt As DateTime = Now
             OpenDatabase()
-            Dim stridx As Integer = KategoriNo("KKK3", ComboBox2.Text)
+            Dim intHosuto12 As Integer = KategoriNo("KKK3", ComboBox2.Text)
             oleCmd = New OleDbCommand("UPDATE PPP3 SET HOSUTO=?,HOSUTO2=?,HOSUTO3=?,HOSUTO4=?,HOSUTO5=?,HOSUTO6='',HOSUTO7=?,HOSUTO8='',HOSUTO9='',HOSUTO10='',HOSUTO11=?,HOSUTO12=? WHERE ID=?", oleCn)
             oleCmd.Parameters.AddWithValue("HOSUTO", TextBox1.Text.Trim)
             oleCmd.Parameters.AddWithValue("HOSUTO2", TextBox2.Text.Trim)
@@ -63,7 +63,7 @@ Public Class frmUpdate3
             oleCmd.Parameters.AddWithValue("HOSUTO5", CStr(dt))
             oleCmd.Parameters.AddWithValue("HOSUTO7", ComboBox2.Text)
             oleCmd.Parameters.AddWithValue("HOSUTO11", TextBox4.Text.Trim)
-            oleCmd.Parameters.AddWithValue("HOSUTO12", CStr(stridx))
+            oleCmd.Parameters.AddWithValue("HOSUTO12", CStr(intHosuto12))
             oleCmd.Parameters.AddWithValue("ID", CInt(ComboBox1.Text))
             oleCmd.ExecuteNonQuery()
             oleCn.Close()
