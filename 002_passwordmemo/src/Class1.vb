@@ -315,7 +315,6 @@ exit_LOGIN:
             strWebDataLocalIpAddress = ips.AddressList(0)
             Dim inputElem As IHTMLElement
             Dim type As String
-            Dim num As Integer
             Dim objCollection As IHTMLElementCollection
             Dim objDocument As HTMLDocument
             objIE = New InternetExplorer()
@@ -328,15 +327,12 @@ exit_LOGIN:
             Loop
             objDocument = objIE.Document
             objCollection = objDocument.getElementsByTagName("input")
-            ' num is never changed, so the first input with a value attribute supplies the public
-            ' address. Exit Sub then skips the final wait.
-            num = 1
+            ' The first input with a value attribute supplies the public address. Exit Sub then
+            ' skips the final wait.
             For Each inputElem In objCollection
                 If Not inputElem.getAttribute("value") Is Nothing Then
-                    if num = 1
-                        strWebDataGrobalIpAddress = inputElem.getAttribute("value").ToString
-                        Exit Sub
-                    End If
+                    strWebDataGrobalIpAddress = inputElem.getAttribute("value").ToString
+                    Exit Sub
                 End If
             Next
             Do While objIE.Busy

@@ -304,7 +304,7 @@ j1:     Dim openform As New Form5
     Private Sub Form1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         Dim intA As Integer
         If Me.WindowState = FormWindowState.Minimized Then
-            Dim intHowMess As String
+            Dim intHowMess As Integer
             ' Answering No leaves the window minimised on the taskbar and does not fill the tray
             ' combo boxes.
             intHowMess = MsgBox("タスクトレイに格納しますか？", MsgBoxStyle.YesNo, "メッセージ")

@@ -149,9 +149,8 @@ Module Module1
         Dim strClassName As String = objStackTrace.GetFrame(0).GetMethod().ReflectedType.FullName
         Dim strMethodName As String = objStackTrace.GetFrame(0).GetMethod().Name
         Dim wincname() As Byte
-        ' WM_KEYDOWN - 1 is 255, so the array holds 256 bytes (0 to 255), enough for the 255
-        ' passed to GetClassName.
-        ReDim wincname(WM_KEYDOWN - 1)
+        ' 256 bytes (0 to 255), enough for the 255 passed to GetClassName.
+        ReDim wincname(255)
         Dim tcname As String = ""
         '子ウィンドウのクラスを取得
         GetClassName(hWnd, wincname, 255)
