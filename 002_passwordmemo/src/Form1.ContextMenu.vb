@@ -99,36 +99,35 @@ Partial Public Class Form1
         Try
             Dim intI As Integer
             Dim lvwI As ListViewItem
-            Dim intXX As Integer
+            Dim intHowMess As Integer
             lvwI = New ListViewItem
             If TabControl1.SelectedIndex = 0 Then
                 ' SelectedItems().Item(0) throws when no row is selected; the Catch below then
                 ' logs the message and shows it, and nothing is deleted.
                 lvwI = ListView1.SelectedItems().Item(0)
                 If ListView1.SelectedItems.Count = 1 Then
-                    intXX = MsgBox(lvwI.SubItems(2).Text & "を削除してもよろしいですか？", MsgBoxStyle.YesNo, "メッセージ")
+                    intHowMess = MsgBox(lvwI.SubItems(2).Text & "を削除してもよろしいですか？", MsgBoxStyle.YesNo, "メッセージ")
                 Else
-                    intXX = MsgBox("これらの" & ListView1.SelectedItems.Count & "個のレコードを削除してもよろしいですか？", MsgBoxStyle.YesNo, "メッセージ")
+                    intHowMess = MsgBox("これらの" & ListView1.SelectedItems.Count & "個のレコードを削除してもよろしいですか？", MsgBoxStyle.YesNo, "メッセージ")
                 End If
             ElseIf TabControl1.SelectedIndex = 1 Then
                 lvwI = ListView2.SelectedItems().Item(0)
                 If ListView2.SelectedItems.Count = 1 Then
-                    intXX = MsgBox(lvwI.SubItems(2).Text & "を削除してもよろしいですか？", MsgBoxStyle.YesNo, "メッセージ")
+                    intHowMess = MsgBox(lvwI.SubItems(2).Text & "を削除してもよろしいですか？", MsgBoxStyle.YesNo, "メッセージ")
                 Else
-                    intXX = MsgBox("これらの" & ListView2.SelectedItems.Count & "個のレコードを削除してもよろしいですか？", MsgBoxStyle.YesNo, "メッセージ")
+                    intHowMess = MsgBox("これらの" & ListView2.SelectedItems.Count & "個のレコードを削除してもよろしいですか？", MsgBoxStyle.YesNo, "メッセージ")
                 End If
             ElseIf TabControl1.SelectedIndex = 2 Then
                 lvwI = ListView3.SelectedItems().Item(0)
                 If ListView3.SelectedItems.Count = 1 Then
-                    intXX = MsgBox(lvwI.SubItems(2).Text & "を削除してもよろしいですか？", MsgBoxStyle.YesNo, "メッセージ")
+                    intHowMess = MsgBox(lvwI.SubItems(2).Text & "を削除してもよろしいですか？", MsgBoxStyle.YesNo, "メッセージ")
                 Else
-                    intXX = MsgBox("これらの" & ListView3.SelectedItems.Count & "個のレコードを削除してもよろしいですか？", MsgBoxStyle.YesNo, "メッセージ")
+                    intHowMess = MsgBox("これらの" & ListView3.SelectedItems.Count & "個のレコードを削除してもよろしいですか？", MsgBoxStyle.YesNo, "メッセージ")
                 End If
             End If
-            ' MsgBox returns 6 for Yes and 7 for No. Only No leaves here, so any other value
-            ' carries on into the delete loop.
-            If intXX = 6 Then
-            ElseIf intXX = 7 Then
+            ' Only No leaves here, so any other value carries on into the delete loop.
+            If intHowMess = MsgBoxResult.Yes Then
+            ElseIf intHowMess = MsgBoxResult.No Then
                 Exit Sub
             End If
             ' ConnectionString can only be changed while the connection is closed, so every Open

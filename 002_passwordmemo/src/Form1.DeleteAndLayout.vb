@@ -31,7 +31,7 @@ Partial Public Class Form1
 j1:
         Cursor.Current = Cursors.WaitCursor
         Dim i, i2, i3, i4 As Integer  '作業用変数
-        Dim booda As String
+        Dim strMessageReturn As String
         Dim lvi As New ListViewItem
         Dim lvi2 As New ListViewItem
         Try
@@ -43,29 +43,29 @@ j1:
                 If ListView1.SelectedItems.Count = 1 Then
                     ' SubItems(2) holds field 1 after a reload, so a single-row prompt names the
                     ' entry by that field.
-                    booda = MsgBox(lvi.SubItems(2).Text + "を削除してもよろしいですか？", MsgBoxStyle.YesNo, "メッセージ")
+                    strMessageReturn = MsgBox(lvi.SubItems(2).Text + "を削除してもよろしいですか？", MsgBoxStyle.YesNo, "メッセージ")
                 Else
-                    booda = MsgBox("これらの" + ListView1.SelectedItems.Count.ToString + "個のレコードを削除してもよろしいですか？", MsgBoxStyle.YesNo, "メッセージ")
+                    strMessageReturn = MsgBox("これらの" + ListView1.SelectedItems.Count.ToString + "個のレコードを削除してもよろしいですか？", MsgBoxStyle.YesNo, "メッセージ")
                 End If
             ElseIf TabControl1.SelectedIndex = 1 Then
                 lvi = ListView2.SelectedItems.Item(0)
                 If ListView2.SelectedItems.Count = 1 Then
-                    booda = MsgBox(lvi.SubItems(2).Text + "を削除してもよろしいですか？", MsgBoxStyle.YesNo, "メッセージ")
+                    strMessageReturn = MsgBox(lvi.SubItems(2).Text + "を削除してもよろしいですか？", MsgBoxStyle.YesNo, "メッセージ")
                 Else
-                    booda = MsgBox("これらの" + ListView2.SelectedItems.Count.ToString + "個のレコードを削除してもよろしいですか？", MsgBoxStyle.YesNo, "メッセージ")
+                    strMessageReturn = MsgBox("これらの" + ListView2.SelectedItems.Count.ToString + "個のレコードを削除してもよろしいですか？", MsgBoxStyle.YesNo, "メッセージ")
                 End If
             ElseIf TabControl1.SelectedIndex = 2 Then
                 lvi = ListView3.SelectedItems.Item(0)
                 If ListView3.SelectedItems.Count = 1 Then
-                    booda = MsgBox(lvi.SubItems(2).Text + "を削除してもよろしいですか？", MsgBoxStyle.YesNo, "メッセージ")
+                    strMessageReturn = MsgBox(lvi.SubItems(2).Text + "を削除してもよろしいですか？", MsgBoxStyle.YesNo, "メッセージ")
                 Else
-                    booda = MsgBox("これらの" + ListView3.SelectedItems.Count.ToString + "個のレコードを削除してもよろしいですか？", MsgBoxStyle.YesNo, "メッセージ")
+                    strMessageReturn = MsgBox("これらの" + ListView3.SelectedItems.Count.ToString + "個のレコードを削除してもよろしいですか？", MsgBoxStyle.YesNo, "メッセージ")
                 End If
             End If
-            ' booda holds the MsgBoxResult as a string and is compared after conversion. Only No
-            ' returns; Yes falls through to the delete.
-            If booda = MsgBoxResult.Yes Then
-            ElseIf booda = MsgBoxResult.No Then
+            ' strMessageReturn holds the MsgBoxResult as a string and is compared after
+            ' conversion. Only No returns; Yes falls through to the delete.
+            If strMessageReturn = MsgBoxResult.Yes Then
+            ElseIf strMessageReturn = MsgBoxResult.No Then
                 Return
             End If
 

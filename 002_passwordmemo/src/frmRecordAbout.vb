@@ -209,9 +209,9 @@ Public Class frmRecordAbout
             Else
                 strMessageReturn = MsgBox("これらの" & ListView1.SelectedItems.Count & "個のレコードを削除してもよろしいですか？", MsgBoxStyle.YesNo, "メッセージ")
             End If
-            ' MsgBox returns 6 for Yes and 7 for No. No returns before the connection is opened.
-            If strMessageReturn = 6 Then ''はい
-            ElseIf strMessageReturn = 7 Then ''いいえ
+            ' No returns before the connection is opened.
+            If strMessageReturn = MsgBoxResult.Yes Then ''はい
+            ElseIf strMessageReturn = MsgBoxResult.No Then ''いいえ
                 Exit Sub
             End If
 
@@ -354,8 +354,8 @@ Public Class frmRecordAbout
             Else
                 strMessageReturn = MsgBox("これらの" & ListView1.SelectedItems.Count & "個のレコードを削除してもよろしいですか？", MsgBoxStyle.YesNo, "メッセージ")
             End If
-            If strMessageReturn = 6 Then ''はい
-            ElseIf strMessageReturn = 7 Then ''いいえ
+            If strMessageReturn = MsgBoxResult.Yes Then ''はい
+            ElseIf strMessageReturn = MsgBoxResult.No Then ''いいえ
                 Exit Sub
             End If
 

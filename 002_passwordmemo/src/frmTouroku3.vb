@@ -251,7 +251,7 @@ Public Class frmTouroku3
     End Sub
 
     Private Sub TextBox2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox2.KeyPress
-        If e.KeyChar = ChrW(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             ' Arguments: forward, tab stops only, nested controls, and wrap to the first control
             ' after the last.
             Me.SelectNextControl(sender, True, True, True, True)
@@ -272,7 +272,7 @@ Public Class frmTouroku3
     End Sub
 
     Private Sub TextBox3_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox3.KeyPress
-        If e.KeyChar = ChrW(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             Me.SelectNextControl(sender, True, True, True, True)
             'エンターキーを押しても、ビープ音が鳴らないようにする
             e.Handled = True
@@ -282,7 +282,7 @@ Public Class frmTouroku3
 
     Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress
 
-        If e.KeyChar = ChrW(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             Me.SelectNextControl(sender, True, True, True, True)
             'エンターキーを押しても、ビープ音が鳴らないようにする
             e.Handled = True
@@ -292,7 +292,7 @@ Public Class frmTouroku3
 
     Private Sub TextBox4_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
 
-        If e.KeyChar = ChrW(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             Me.SelectNextControl(sender, True, True, True, True)
             'エンターキーを押しても、ビープ音が鳴らないようにする
             e.Handled = True
@@ -426,7 +426,7 @@ Public Class frmTouroku3
     End Sub
 
     Private Sub TextBox4_KeyPress1(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox4.KeyPress
-        If e.KeyChar = ChrW(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             Me.SelectNextControl(sender, True, True, True, True)
             'エンターキーを押しても、ビープ音が鳴らないようにする
             e.Handled = True
